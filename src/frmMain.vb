@@ -346,6 +346,7 @@ Public Class frmMain
             Exit Sub
         Else
             Dim intLoopCounter As Integer
+            bravoRemove = False : seRemove = False : PRORemove = False : xrpRemove = False : iiRemove = False : xrRemove = False : clp810Remove = False : clp800Remove = False : clp400Remove = False : sigZ6Remove = False
             If chkBravo2.Checked = True Then : iiRemove = True : End If
             If chkBravo.Checked = True Then : bravoRemove = True : End If
             If chkBravoSE.Checked = True Then : seRemove = True : End If
@@ -930,6 +931,7 @@ Public Class frmMain
 
 
         sepkgCount = 0
+        ReDim sePkgDelList(0)
 
 
         For intLoopCounter = 0 To UBound(myFiles)
@@ -962,6 +964,7 @@ Public Class frmMain
         Next
 
         PROpkgCount = 0
+        ReDim PROPkgDelList(0)
         For intLoopCounter = 0 To UBound(myFiles)
             If My.Computer.FileSystem.FileExists(myFiles(intLoopCounter)) Then
                 Dim PRO As StreamReader = New StreamReader(myFiles(intLoopCounter))
@@ -983,6 +986,7 @@ Public Class frmMain
 
 
         XRpkgCount = 0
+        ReDim XRPkgDelList(0)
         For intLoopCounter = 0 To UBound(myFiles)
             If My.Computer.FileSystem.FileExists(myFiles(intLoopCounter)) Then
                 Dim XR As StreamReader = New StreamReader(myFiles(intLoopCounter))
@@ -1005,6 +1009,7 @@ Public Class frmMain
         Next
 
         iipkgCount = 0
+        ReDim iiPkgDelList(0)
         For intLoopCounter = 0 To UBound(myFiles)
             If My.Computer.FileSystem.FileExists(myFiles(intLoopCounter)) Then
                 Dim ii As StreamReader = New StreamReader(myFiles(intLoopCounter))
@@ -1024,6 +1029,7 @@ Public Class frmMain
 
 
         XRPpkgCount = 0
+        ReDim XRPPkgDelList(0)
         For intLoopCounter = 0 To UBound(myFiles)
             If My.Computer.FileSystem.FileExists(myFiles(intLoopCounter)) Then
                 Dim XRP As StreamReader = New StreamReader(myFiles(intLoopCounter))
@@ -1043,6 +1049,7 @@ Public Class frmMain
 
 
         bravopkgCount = 0
+        ReDim bravoPkgDelList(0)
         For intLoopCounter = 0 To UBound(myFiles)
             If My.Computer.FileSystem.FileExists(myFiles(intLoopCounter)) Then
                 Dim bravo As StreamReader = New StreamReader(myFiles(intLoopCounter))
@@ -1067,6 +1074,7 @@ Public Class frmMain
 
 
         clp810pkgCount = 0
+        ReDim clp810PkgDelList(0)
         For intLoopCounter = 0 To UBound(myFiles)
             If My.Computer.FileSystem.FileExists(myFiles(intLoopCounter)) Then
                 Dim clp810 As StreamReader = New StreamReader(myFiles(intLoopCounter))
@@ -1087,6 +1095,7 @@ Public Class frmMain
         Next
 
         clp800pkgCount = 0
+        ReDim clp800PkgDelList(0)
         For intLoopCounter = 0 To UBound(myFiles)
             If My.Computer.FileSystem.FileExists(myFiles(intLoopCounter)) Then
                 Dim clp800 As StreamReader = New StreamReader(myFiles(intLoopCounter))
@@ -1106,6 +1115,7 @@ Public Class frmMain
         Next
 
         clp400pkgCount = 0
+        ReDim clp400PkgDelList(0)
         For intLoopCounter = 0 To UBound(myFiles)
             If My.Computer.FileSystem.FileExists(myFiles(intLoopCounter)) Then
                 Dim clp400 As StreamReader = New StreamReader(myFiles(intLoopCounter))
@@ -1125,6 +1135,7 @@ Public Class frmMain
         Next
 
         sigz6pkgCount = 0
+        ReDim sigz6PkgDelList(0)
         For intLoopCounter = 0 To UBound(myFiles)
             If My.Computer.FileSystem.FileExists(myFiles(intLoopCounter)) Then
                 Dim sigz6 As StreamReader = New StreamReader(myFiles(intLoopCounter))
