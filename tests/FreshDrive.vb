@@ -66,8 +66,9 @@ Public MustInherit Class FreshDrive
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        For Each program In started.Where(Function(p) Not p.HasExited)
-            program.Kill()
+        For Each program In started
+            If Not program.HasExited Then program.Kill()
+            program.WaitForExit()
         Next
         Directory.Delete(WorkingFolder, True)
     End Sub

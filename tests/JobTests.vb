@@ -92,8 +92,11 @@ Public Class JobTests
     <Fact>
     Public Sub ExitEndsTheProgram()
         Dim started = Start(Path.Combine(Repo, "stubs", "start"), WorkingFolder)
-        Start("xdotool", "search --sync --onlyvisible --name ^Notice$ windowfocus --sync key Return").WaitForExit(30000)
-        Start("xdotool", "search --sync --onlyvisible --name ""Torlafen Driver Remover"" windowfocus --sync key alt+x").WaitForExit(30000)
+        ' Keys sent to each window of that title, not typed: a typed key whose window closes before its
+        ' release stays held down for the tests after this one. A window of an ended program that the
+        ' test process has not yet taken down takes no keys.
+        Start("xdotool", "search --sync --onlyvisible --name ^Notice$ key --window %@ Return").WaitForExit(30000)
+        Start("xdotool", "search --sync --onlyvisible --name ""Torlafen Driver Remover"" key --window %@ alt+x").WaitForExit(30000)
         Assert.True(started.WaitForExit(20000))
     End Sub
 End Class

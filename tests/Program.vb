@@ -5,8 +5,15 @@
 Friend Class Program
     Implements IDisposable
 
+    Private Shared ReadOnly openForms As FormCollection
     Private ReadOnly ui As Thread
     Public ReadOnly Main As Form
+
+    Shared Sub New()
+        ' Taken on the test's thread before any program's thread starts: Windows Forms sets itself up
+        ' on the first thread that asks, and two threads asking at once can hang.
+        openForms = Application.OpenForms
+    End Sub
 
     Public Sub New()
         ui = New Thread(Sub() GetType(ElvaDex.frmMain).Assembly.EntryPoint.Invoke(Nothing, {New String() {}}))
@@ -19,7 +26,7 @@ Friend Class Program
     ''' <summary>The visible window with this title, or Nothing.</summary>
     Public Shared Function OpenForm(ByVal title As String) As Form
         Try
-            For Each form As Form In Application.OpenForms
+            For Each form As Form In openForms
                 If form.Text = title AndAlso form.Visible Then Return form
             Next
         Catch ex As InvalidOperationException
@@ -55,9 +62,11 @@ Friend Class Program
     Public Shared Sub Answer(ByVal title As String)
         Dim box = WaitForm(title)
         Click(box, "OK")
-        While box.Visible
+        For tries = 1 To 600
+            If Not box.Visible Then Return
             Thread.Sleep(50)
-        End While
+        Next
+        Throw New TimeoutException("""" & title & """ stays up")
     End Sub
 
     Public Sub FindDrivers()
@@ -90,8 +99,8 @@ Friend Class Program
     End Function
 
     Public Sub Dispose() Implements IDisposable.Dispose
-        If ui.IsAlive Then Main.BeginInvoke(Sub() Application.OpenForms.Cast(Of Form).ToList().ForEach(Sub(form) form.Close()))
-        ui.Join()
+        If ui.IsAlive Then Main.BeginInvoke(Sub() openForms.Cast(Of Form).ToList().ForEach(Sub(form) form.Close()))
+        ui.Join(30000)
         ' Has Mono send the X server the unmapping of the program's windows, held back once their
         ' thread has ended, so that no stale window stays on the screen.
         Application.DoEvents()
