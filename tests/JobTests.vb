@@ -93,10 +93,13 @@ Public Class JobTests
     Public Sub ExitEndsTheProgram()
         Dim started = Start(Path.Combine(Repo, "stubs", "start"), WorkingFolder)
         ' Keys sent to each window of that title, not typed: a typed key whose window closes before its
-        ' release stays held down for the tests after this one. A window of an ended program that the
-        ' test process has not yet taken down takes no keys.
-        Start("xdotool", "search --sync --onlyvisible --name ^Notice$ key --window %@ Return").WaitForExit(30000)
-        Start("xdotool", "search --sync --onlyvisible --name ""Torlafen Driver Remover"" key --window %@ alt+x").WaitForExit(30000)
-        Assert.True(started.WaitForExit(20000))
+        ' release stays held down for the tests after this one. They go again till the program ends,
+        ' as a key that comes before its window is ready for it is lost.
+        For tries = 1 To 20
+            Start("xdotool", "search --onlyvisible --name ^Notice$ key --window %@ Return").WaitForExit(10000)
+            Start("xdotool", "search --onlyvisible --name ""Torlafen Driver Remover"" key --window %@ alt+x").WaitForExit(10000)
+            If started.WaitForExit(1000) Then Exit For
+        Next
+        Assert.True(started.HasExited)
     End Sub
 End Class
