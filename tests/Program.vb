@@ -10,8 +10,8 @@ Friend Class Program
     Public ReadOnly Main As Form
 
     Shared Sub New()
-        ' Taken on the test's thread before any program's thread starts: Windows Forms sets itself up
-        ' on the first thread that asks, and two threads asking at once can hang.
+        ' Taken on the test's thread before any program's thread starts, so that Application's set-up,
+        ' which opens Mono's X connection, runs on one thread and not on two at once.
         openForms = Application.OpenForms
     End Sub
 
