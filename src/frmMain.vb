@@ -423,7 +423,7 @@ Public Class frmMain
                         My.Computer.FileSystem.DeleteDirectory(programData & "\PTI\Drivers\Disc Publisher SE\", DeleteDirectoryOption.DeleteAllContents)
                     End If
                 Catch ex As Exception
-                    MessageBox.Show("Access denied to " & programData & "PTI\Drivers\Disc Publisher SE" & vbCrLf & "Make sure you have full administrator rights and that the file is not marked as read-only, then close all applications and attempt to remove it again.  Contact your system admnistrator or Torlafen Technical Support if you need further assistance.", "Error", MessageBoxButtons.OK)
+                    MessageBox.Show("Access denied to " & programData & "\PTI\Drivers\Disc Publisher SE" & vbCrLf & "Make sure you have full administrator rights and that the file is not marked as read-only, then close all applications and attempt to remove it again.  Contact your system admnistrator or Torlafen Technical Support if you need further assistance.", "Error", MessageBoxButtons.OK)
                 End Try
             End If
 
@@ -589,7 +589,7 @@ Public Class frmMain
                         My.Computer.FileSystem.DeleteDirectory(programData & "\PTI\Drivers\Disc Publisher XRP\", DeleteDirectoryOption.DeleteAllContents)
                     End If
                 Catch ex As Exception
-                    MessageBox.Show("Access denied to " & programData & "All Users\Application Data\PTI\Drivers\Disc Publisher XRP" & vbCrLf & "Make sure you have full administrator rights and that the file is not marked as read-only, then close all applications and attempt to remove it again.  Contact your system admnistrator or Torlafen Technical Support if you need further assistance.", "Error", MessageBoxButtons.OK)
+                    MessageBox.Show("Access denied to " & programData & "\PTI\Drivers\Disc Publisher XRP" & vbCrLf & "Make sure you have full administrator rights and that the file is not marked as read-only, then close all applications and attempt to remove it again.  Contact your system admnistrator or Torlafen Technical Support if you need further assistance.", "Error", MessageBoxButtons.OK)
                 End Try
             End If
 
@@ -666,7 +666,7 @@ Public Class frmMain
                         My.Computer.FileSystem.DeleteDirectory(programData & "\PTI\Drivers\Color Label 810\", DeleteDirectoryOption.DeleteAllContents)
                     End If
                 Catch ex As Exception
-                    MessageBox.Show("Access denied to " & programData & "All Users\Application Data\PTI\Drivers\Color Label 810" & vbCrLf & "Make sure you have full administrator rights and that the file is not marked as read-only, then close all applications and attempt to remove it again.  Contact your system admnistrator or Torlafen Technical Support if you need further assistance.", "Error", MessageBoxButtons.OK)
+                    MessageBox.Show("Access denied to " & programData & "\PTI\Drivers\Color Label 810" & vbCrLf & "Make sure you have full administrator rights and that the file is not marked as read-only, then close all applications and attempt to remove it again.  Contact your system admnistrator or Torlafen Technical Support if you need further assistance.", "Error", MessageBoxButtons.OK)
                 End Try
             End If
 

@@ -26,7 +26,7 @@ Public Class JobTests
 
     <Fact>
     Public Sub RemoveDriverFilesRemovesJustTheTickedModels()
-        Queues("Disc Publisher SE", "Color Label 810 #2", "Color Label 400")
+        Queues("Disc Publisher SE", "Color Label 810 #2", "Disc Publisher SE (USB)", "Color Label 400")
         Create("C:\Windows\inf\oem3.inf", "Disc Publisher SE")
         Create("C:\Windows\inf\oem3.pnf")
         Create("C:\Windows\inf\oem7.inf", "Color Label 810")
