@@ -384,7 +384,7 @@ Public Class frmMain
                         If My.Computer.FileSystem.FileExists("C:\Windows\inf\oem" & sePkgDelList(intLoopCounter) & ".inf") = True Then
                             ' ATTRIB also runs without waiting. The 1400 ms pause gives it time to
                             ' clear the read-only flag before DeleteFile runs.
-                            Process.Start("ATTRIB", "-r oem" & sePkgDelList(intLoopCounter) & ".inf") ' clean up driver files
+                            Process.Start("ATTRIB", "-r ""C:\Windows\inf\oem" & sePkgDelList(intLoopCounter) & ".inf""") ' clean up driver files
                             Sleep(1400)
                             My.Computer.FileSystem.DeleteFile("C:\Windows\inf\oem" & sePkgDelList(intLoopCounter) & ".inf")
                         End If
@@ -393,7 +393,7 @@ Public Class frmMain
                     End Try
                     Try
                         If My.Computer.FileSystem.FileExists("C:\Windows\inf\oem" & sePkgDelList(intLoopCounter) & ".pnf") = True Then
-                            Process.Start("ATTRIB", "-r oem" & sePkgDelList(intLoopCounter) & ".pnf") ' clean up pnf file
+                            Process.Start("ATTRIB", "-r ""C:\Windows\inf\oem" & sePkgDelList(intLoopCounter) & ".pnf""") ' clean up pnf file
                             My.Computer.FileSystem.DeleteFile("C:\Windows\inf\oem" & sePkgDelList(intLoopCounter) & ".pnf")
                         End If
                     Catch ex As Exception
@@ -438,7 +438,7 @@ Public Class frmMain
                 For intLoopCounter = 1 To UBound(PROPkgDelList)
                     Try
                         If My.Computer.FileSystem.FileExists("C:\Windows\inf\oem" & PROPkgDelList(intLoopCounter) & ".inf") = True Then
-                            Process.Start("ATTRIB", "-r oem" & PROPkgDelList(intLoopCounter) & ".inf")
+                            Process.Start("ATTRIB", "-r ""C:\Windows\inf\oem" & PROPkgDelList(intLoopCounter) & ".inf""")
                             Sleep(1400)
                             My.Computer.FileSystem.DeleteFile("C:\Windows\inf\oem" & PROPkgDelList(intLoopCounter) & ".inf")
                         End If
@@ -485,7 +485,7 @@ Public Class frmMain
                 For intLoopCounter = 1 To UBound(iiPkgDelList)
                     Try
                         If My.Computer.FileSystem.FileExists("C:\Windows\inf\oem" & iiPkgDelList(intLoopCounter) & ".inf") = True Then
-                            Process.Start("ATTRIB", "-r oem" & iiPkgDelList(intLoopCounter) & ".inf")
+                            Process.Start("ATTRIB", "-r ""C:\Windows\inf\oem" & iiPkgDelList(intLoopCounter) & ".inf""")
                             Sleep(1400)
                             My.Computer.FileSystem.DeleteFile("C:\Windows\inf\oem" & iiPkgDelList(intLoopCounter) & ".inf")
                         End If
@@ -519,7 +519,7 @@ Public Class frmMain
                 For intLoopCounter = 1 To UBound(XRPkgDelList)
                     Try
                         If My.Computer.FileSystem.FileExists("C:\Windows\inf\oem" & XRPkgDelList(intLoopCounter) & ".inf") = True Then
-                            Process.Start("ATTRIB", "-r oem" & XRPkgDelList(intLoopCounter) & ".inf")
+                            Process.Start("ATTRIB", "-r ""C:\Windows\inf\oem" & XRPkgDelList(intLoopCounter) & ".inf""")
                             Sleep(1400)
                             My.Computer.FileSystem.DeleteFile("C:\Windows\inf\oem" & XRPkgDelList(intLoopCounter) & ".inf")
                         End If
@@ -555,7 +555,7 @@ Public Class frmMain
                 For intLoopCounter = 1 To UBound(XRPPkgDelList)
                     Try
                         If My.Computer.FileSystem.FileExists("C:\Windows\inf\oem" & XRPPkgDelList(intLoopCounter) & ".inf") = True Then
-                            Process.Start("ATTRIB", "-r oem" & XRPPkgDelList(intLoopCounter) & ".inf")
+                            Process.Start("ATTRIB", "-r ""C:\Windows\inf\oem" & XRPPkgDelList(intLoopCounter) & ".inf""")
                             Sleep(1400)
                             My.Computer.FileSystem.DeleteFile("C:\Windows\inf\oem" & XRPPkgDelList(intLoopCounter) & ".inf")
                         End If
@@ -603,7 +603,7 @@ Public Class frmMain
                 For intLoopCounter = 1 To UBound(bravoPkgDelList)
                     Try
                         If My.Computer.FileSystem.FileExists("C:\Windows\inf\oem" & bravoPkgDelList(intLoopCounter) & ".inf") = True Then
-                            Process.Start("ATTRIB", "-r oem" & bravoPkgDelList(intLoopCounter) & ".inf")
+                            Process.Start("ATTRIB", "-r ""C:\Windows\inf\oem" & bravoPkgDelList(intLoopCounter) & ".inf""")
                             Sleep(1400)
                             My.Computer.FileSystem.DeleteFile("C:\Windows\inf\oem" & bravoPkgDelList(intLoopCounter) & ".inf")
                         End If
@@ -634,7 +634,7 @@ Public Class frmMain
                 For intLoopCounter = 1 To UBound(clp810PkgDelList)
                     Try
                         If My.Computer.FileSystem.FileExists("C:\Windows\inf\oem" & clp810PkgDelList(intLoopCounter) & ".inf") = True Then
-                            Process.Start("ATTRIB", "-r oem" & clp810PkgDelList(intLoopCounter) & ".inf")
+                            Process.Start("ATTRIB", "-r ""C:\Windows\inf\oem" & clp810PkgDelList(intLoopCounter) & ".inf""")
                             Sleep(1400)
                             My.Computer.FileSystem.DeleteFile("C:\Windows\inf\oem" & clp810PkgDelList(intLoopCounter) & ".inf")
                         End If
@@ -680,7 +680,7 @@ Public Class frmMain
                 For intLoopCounter = 1 To UBound(clp800PkgDelList)
                     Try
                         If My.Computer.FileSystem.FileExists("C:\Windows\inf\oem" & clp800PkgDelList(intLoopCounter) & ".inf") = True Then
-                            Process.Start("ATTRIB", "-r oem" & clp800PkgDelList(intLoopCounter) & ".inf")
+                            Process.Start("ATTRIB", "-r ""C:\Windows\inf\oem" & clp800PkgDelList(intLoopCounter) & ".inf""")
                             Sleep(1400)
                             My.Computer.FileSystem.DeleteFile("C:\Windows\inf\oem" & clp800PkgDelList(intLoopCounter) & ".inf")
                         End If
@@ -713,7 +713,7 @@ Public Class frmMain
 
                     Try
                         If My.Computer.FileSystem.FileExists("C:\Windows\inf\oem" & clp400PkgDelList(intLoopCounter) & ".inf") = True Then
-                            Process.Start("ATTRIB", "-r oem" & clp400PkgDelList(intLoopCounter) & ".inf")
+                            Process.Start("ATTRIB", "-r ""C:\Windows\inf\oem" & clp400PkgDelList(intLoopCounter) & ".inf""")
                             Sleep(1400)
                             My.Computer.FileSystem.DeleteFile("C:\Windows\inf\oem" & clp400PkgDelList(intLoopCounter) & ".inf")
                         End If
@@ -764,7 +764,7 @@ Public Class frmMain
                 For intLoopCounter = 1 To UBound(sigz6PkgDelList)
                     Try
                         If My.Computer.FileSystem.FileExists("C:\Windows\inf\oem" & sigz6PkgDelList(intLoopCounter) & ".inf") = True Then
-                            Process.Start("ATTRIB", "-r oem" & sigz6PkgDelList(intLoopCounter) & ".inf")
+                            Process.Start("ATTRIB", "-r ""C:\Windows\inf\oem" & sigz6PkgDelList(intLoopCounter) & ".inf""")
                             Sleep(1400)
                             My.Computer.FileSystem.DeleteFile("C:\Windows\inf\oem" & sigz6PkgDelList(intLoopCounter) & ".inf") 'Driver file removement
                         End If

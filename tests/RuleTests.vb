@@ -45,6 +45,22 @@ Public Class RuleTests
     End Sub
 
     <Fact>
+    Public Sub ARemovalClearsTheReadOnlyFlagOfTheInfItDeletes()
+        Create("C:\Windows\inf\oem3.inf", "Disc Publisher SE")
+        File.SetAttributes("C:\Windows\inf\oem3.inf", FileAttributes.ReadOnly)
+        ' A second name for the INF's file shows its flag once the INF is deleted.
+        Start("ln", """C:\Windows\inf\oem3.inf"" second.inf").WaitForExit()
+        Using program As New Program
+            program.FindDrivers()
+            program.Tick("chkBravoSE")
+            program.RemoveDriverFiles()
+            Program.Answer("Completed")
+        End Using
+        Assert.False(Exists("C:\Windows\inf\oem3.inf"))
+        Assert.False(File.GetAttributes("second.inf").HasFlag(FileAttributes.ReadOnly))
+    End Sub
+
+    <Fact>
     Public Sub AFailedDeleteShowsAccessDeniedAndTheRunGoesOnToCompleted()
         Dim data = "C:\Documents and Settings\All Users\Application Data\PTI\Drivers\Color Label 810"
         DataFolder(data)
