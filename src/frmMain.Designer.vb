@@ -36,7 +36,7 @@ Partial Class frmMain
         Me.chkBravo2 = New System.Windows.Forms.CheckBox()
         Me.btnRemove = New System.Windows.Forms.Button()
         Me.btnExit = New System.Windows.Forms.Button()
-        Me.Button1 = New System.Windows.Forms.Button()
+        Me.btnFind = New System.Windows.Forms.Button()
         Me.GroupBox1.SuspendLayout()
         Me.SuspendLayout()
         '
@@ -187,14 +187,14 @@ Partial Class frmMain
         Me.btnExit.Text = "E&xit"
         Me.btnExit.UseVisualStyleBackColor = True
         '
-        'Button1
+        'btnFind
         '
-        Me.Button1.Location = New System.Drawing.Point(12, 172)
-        Me.Button1.Name = "Button1"
-        Me.Button1.Size = New System.Drawing.Size(133, 38)
-        Me.Button1.TabIndex = 3
-        Me.Button1.Text = "&Find Drivers"
-        Me.Button1.UseVisualStyleBackColor = True
+        Me.btnFind.Location = New System.Drawing.Point(12, 172)
+        Me.btnFind.Name = "btnFind"
+        Me.btnFind.Size = New System.Drawing.Size(133, 38)
+        Me.btnFind.TabIndex = 3
+        Me.btnFind.Text = "&Find Drivers"
+        Me.btnFind.UseVisualStyleBackColor = True
         '
         'frmMain
         '
@@ -203,7 +203,7 @@ Partial Class frmMain
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.ClientSize = New System.Drawing.Size(298, 261)
-        Me.Controls.Add(Me.Button1)
+        Me.Controls.Add(Me.btnFind)
         Me.Controls.Add(Me.btnExit)
         Me.Controls.Add(Me.btnRemove)
         Me.Controls.Add(Me.GroupBox1)
@@ -233,6 +233,6 @@ Partial Class frmMain
     Friend WithEvents btnRemove As System.Windows.Forms.Button
     Friend WithEvents chkBravoSE As System.Windows.Forms.CheckBox
     Friend WithEvents btnExit As System.Windows.Forms.Button
-    Friend WithEvents Button1 As System.Windows.Forms.Button
+    Friend WithEvents btnFind As System.Windows.Forms.Button
 
 End Class

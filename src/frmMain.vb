@@ -288,7 +288,7 @@ Public Class frmMain
     ''' model name, then the data folders. Pauses separate these steps because each tool it starts
     ''' runs on its own.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
+    Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
         Dim challengeProcess As New Diagnostics.Process
         Dim foundprocesses As Integer = 0
         Dim intFoundProcesses(0) As Object
@@ -802,7 +802,7 @@ Public Class frmMain
     ''' then checks driver files, folders and registry keys. Any hit enables the model's box, so a
     ''' model can be offered even after its queue or INF is gone.
     ''' </summary>
-    Private Sub Button1_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
+    Private Sub btnFind_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnFind.Click
         Dim intLoopCounter As Integer
 
         ' Each found array goes back to one empty slot with its count at zero, so stale queue

@@ -70,7 +70,7 @@ Friend Class Program
     End Sub
 
     Public Sub FindDrivers()
-        Main.Invoke(Sub() Find(Of Button)(Main, "Button1").PerformClick())
+        Main.Invoke(Sub() Find(Of Button)(Main, "btnFind").PerformClick())
     End Sub
 
     Public Sub RemoveDriverFiles()
