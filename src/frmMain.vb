@@ -289,40 +289,40 @@ Public Class frmMain
     ''' runs on its own.
     ''' </summary>
     Private Sub btnRemove_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnRemove.Click
-        Dim challengeProcess As New Diagnostics.Process
+        Dim challengeProcess As Diagnostics.Process
         Dim foundprocesses As Integer = 0
-        Dim intFoundProcesses(0) As Object
+        Dim foundProcessNames(0) As Object
         ' Process names carry no ".exe". With no wildcard characters, Like needs the whole name to
         ' match, just as "=" does. Each running instance adds its own entry.
         For Each challengeProcess In Process.GetProcesses(".") ' Run through all of the processes.
             If challengeProcess.ProcessName = "stcd" Then ' if one of them matches the program name as shown below
-                ReDim Preserve intFoundProcesses(foundprocesses) ' Increase intFoundProcesses
-                intFoundProcesses(foundprocesses) = "SureThing CD Labeler"
+                ReDim Preserve foundProcessNames(foundprocesses) ' Increase foundProcessNames
+                foundProcessNames(foundprocesses) = "SureThing CD Labeler"
                 foundprocesses += 1
             End If
             If challengeProcess.ProcessName = "PTPublisher" Then ' if one of them matches the program name as shown below
-                ReDim Preserve intFoundProcesses(foundprocesses) ' Increase intFoundProcesses
-                intFoundProcesses(foundprocesses) = "PTPublisher"
+                ReDim Preserve foundProcessNames(foundprocesses) ' Increase foundProcessNames
+                foundProcessNames(foundprocesses) = "PTPublisher"
                 foundprocesses += 1
             End If
             If challengeProcess.ProcessName Like "PrimoDVD" Then ' if one of them matches the program name as shown below
-                ReDim Preserve intFoundProcesses(foundprocesses) ' Increase intFoundProcesses
-                intFoundProcesses(foundprocesses) = "PrimoDVD"
+                ReDim Preserve foundProcessNames(foundprocesses) ' Increase foundProcessNames
+                foundProcessNames(foundprocesses) = "PrimoDVD"
                 foundprocesses += 1
             End If
             If challengeProcess.ProcessName Like "PTBurn" Then ' if one of them matches the program name as shown below
-                ReDim Preserve intFoundProcesses(foundprocesses) ' Increase intFoundProcesses
-                intFoundProcesses(foundprocesses) = "PTBurn"
+                ReDim Preserve foundProcessNames(foundprocesses) ' Increase foundProcessNames
+                foundProcessNames(foundprocesses) = "PTBurn"
                 foundprocesses += 1
             End If
             If challengeProcess.ProcessName Like "PTRip" Then ' if one of them matches the program name as shown below
-                ReDim Preserve intFoundProcesses(foundprocesses) ' Increase intFoundProcesses
-                intFoundProcesses(foundprocesses) = "PTRip"
+                ReDim Preserve foundProcessNames(foundprocesses) ' Increase foundProcessNames
+                foundProcessNames(foundprocesses) = "PTRip"
                 foundprocesses += 1
             End If
             If challengeProcess.ProcessName Like "nicese4" Then ' if one of them matches the program name as shown below
-                ReDim Preserve intFoundProcesses(foundprocesses) ' Increase intFoundProcesses
-                intFoundProcesses(foundprocesses) = "NiceLabel 4"
+                ReDim Preserve foundProcessNames(foundprocesses) ' Increase foundProcessNames
+                foundProcessNames(foundprocesses) = "NiceLabel 4"
                 foundprocesses += 1
             End If
         Next
@@ -333,8 +333,8 @@ Public Class frmMain
             Dim intLoopCounter As Integer
             ' The array grows by one per match from a single slot, so here UBound equals
             ' foundprocesses - 1.
-            For intLoopCounter = 0 To UBound(intFoundProcesses)
-                frmProcessChecker.lstProcesses.Items.Add(intFoundProcesses(intLoopCounter))
+            For intLoopCounter = 0 To UBound(foundProcessNames)
+                frmProcessChecker.lstProcesses.Items.Add(foundProcessNames(intLoopCounter))
             Next
             frmProcessChecker.Hide()
             frmProcessChecker.Show()
