@@ -1238,41 +1238,41 @@ Public Class frmMain
 
         'Registry document searches
         'Disc Publisher SE
-        Dim sesearch1
-        ' sesearch1 is an untyped Object. A missing key leaves it Nothing, which does not equal
+        Dim seMfg
+        ' seMfg is an untyped Object. A missing key leaves it Nothing, which does not equal
         ' "Torlafen".
         If seExists = False Then
             ' GetValue returns Nothing when the key is missing. It returns the default "Torlafen"
             ' when the key exists without an mfg value. A match therefore means the key exists and
             ' mfg is either absent or equal to "Torlafen". ControlSet001 is read directly.
-            sesearch1 = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPRINT\Torlafen_Technology_Inc.Disc_Publisher_se", "mfg", "Torlafen")
-            If sesearch1 = "Torlafen" Then
+            seMfg = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPRINT\Torlafen_Technology_Inc.Disc_Publisher_se", "mfg", "Torlafen")
+            If seMfg = "Torlafen" Then
                 seExists = True
             End If
         End If
-        Dim pro1 As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Disc_Publisher_PRO", "mfg", "Torlafen")
-        If pro1 = "Torlafen" Then PROExists = True
+        Dim proMfg As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Disc_Publisher_PRO", "mfg", "Torlafen")
+        If proMfg = "Torlafen" Then PROExists = True
 
-        Dim xr1 As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Disc_Publisher_XR", "mfg", "Torlafen")
-        If xr1 = "Torlafen" Then xrExists = True
+        Dim xrMfg As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Disc_Publisher_XR", "mfg", "Torlafen")
+        If xrMfg = "Torlafen" Then xrExists = True
 
-        Dim ii1 As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Disc_Publisher_II", "mfg", "Torlafen")
-        If ii1 = "Torlafen" Then iiExists = True
+        Dim iiMfg As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Disc_Publisher_II", "mfg", "Torlafen")
+        If iiMfg = "Torlafen" Then iiExists = True
 
-        Dim xrp1 As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Disc_Publisher_XRP", "mfg", "Torlafen")
-        If xrp1 = "Torlafen" Then xrpExists = True
+        Dim xrpMfg As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Disc_Publisher_XRP", "mfg", "Torlafen")
+        If xrpMfg = "Torlafen" Then xrpExists = True
 
-        Dim lbl810 As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Color_Label_810", "mfg", "Torlafen")
-        If lbl810 = "Torlafen" Then clp810Exists = True
+        Dim clp810Mfg As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Color_Label_810", "mfg", "Torlafen")
+        If clp810Mfg = "Torlafen" Then clp810Exists = True
 
-        Dim lbl400 As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\PTIColor_Label_400", "mfg", "Torlafen")
-        If lbl400 = "Torlafen" Then clp400Exists = True
+        Dim clp400Mfg As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\PTIColor_Label_400", "mfg", "Torlafen")
+        If clp400Mfg = "Torlafen" Then clp400Exists = True
 
-        Dim lblz6 As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.CD_Color_Printer_6", "mfg", "Torlafen")
-        If lblz6 = "Torlafen" Then sigZ6Exists = True
+        Dim sigZ6Mfg As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.CD_Color_Printer_6", "mfg", "Torlafen")
+        If sigZ6Mfg = "Torlafen" Then sigZ6Exists = True
 
-        Dim b1 As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Disc_Publisher", "mfg", "Torlafen")
-        If b1 = "Torlafen" Then bravoExists = True
+        Dim bravoMfg As String = My.Computer.Registry.GetValue("HKEY_LOCAL_MACHINE\System\ControlSet001\Enum\USBPrint\Torlafen_Technology_Inc.Disc_Publisher", "mfg", "Torlafen")
+        If bravoMfg = "Torlafen" Then bravoExists = True
 
         ' The designer creates every box disabled. Boxes are only enabled here and only disabled
         ' again after a removal run.
